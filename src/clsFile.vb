@@ -59,6 +59,34 @@ Partial Public Class clsFile
         InnerList.Add(Value)
         Return Value
     End Function
+    ''' <summary>
+    ''' An empty path adds a new untitled document. Otherwise the file is read and decoded with
+    ''' objEncoding, its byte-order mark left out. The document gets a window menu item and becomes
+    ''' the selected one.
+    ''' </summary>
+    Public Function Add(ByVal sPath As String, ByVal objEncoding As Text.Encoding) As Files
+        Dim subFile As New Files
+        Dim mnuFile As New MenuItem
+
+        If sPath = "" Then
+            subFile.Name = sNonameTitle & (NonameCount + 1) & ".txt"
+            subFile.IsNoname = True
+        Else
+            subFile.Path = sPath
+            Dim objReader As New StreamReader(sPath, objEncoding, False)
+            subFile.Data = objReader.ReadToEnd
+            objReader.Close()
+        End If
+        subFile.Encoding = objEncoding
+        Add(subFile)
+
+        mnuFile.Text = subFile.Name
+        AddHandler mnuFile.Click, AddressOf frmMain.mnuFileList_Click
+        mnuList.MenuItems.Add(mnuFile)
+        ' The first document has no document before it whose edits must be kept.
+        If nIndex = -1 Then nIndex = Count - 1
+        Return FileAcvivate(Count - 1)
+    End Function
     Public Function Addnew() As Files
         Return Add("", frmMain.clsPref.EncodingValue)
     End Function

@@ -30,6 +30,25 @@ Public Class MsgWindow
 End Class
 
 ''' <summary>
+''' Gathers a string one character at a time. Each call carries one character's code, and a code of
+''' 0 ends the string: StringOK is raised with the characters gathered, and a new string begins.
+''' </summary>
+Public Class BuildString
+    Public Event StringOK(ByVal Result As String)
+    Private sbResult As New System.Text.StringBuilder
+
+    Public Sub c(ByVal nChar As IntPtr)
+        If nChar = IntPtr.Zero Then
+            Dim sResult As String = sbResult.ToString
+            sbResult.Length = 0
+            RaiseEvent StringOK(sResult)
+        Else
+            sbResult.Append(ChrW(nChar.ToInt32))
+        End If
+    End Sub
+End Class
+
+''' <summary>
 ''' Settings are stored as values under one key in HKEY_CURRENT_USER. A value missing on read is
 ''' written back with its default, so the first read creates it.
 ''' </summary>

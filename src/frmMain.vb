@@ -181,8 +181,8 @@ Public Class frmMain
             If cmbFont.SelectedIndex = 0 Then
                 cmbFont.Text = "Tahoma"
             Else
-                ' clsPref.FontBold is a FontStyle and is passed straight to the Font constructor.
-                Dim ffFont As New Font(clsPref.FontName, clsPref.FontSize, clsPref.FontBold)
+                ' clsPref.FontBold holds a FontStyle value.
+                Dim ffFont As New Font(clsPref.FontName, clsPref.FontSize, CType(clsPref.FontBold, FontStyle))
                 tbSrc.Font = ffFont
                 tbDest.Font = ffFont
             End If
@@ -267,6 +267,8 @@ Public Class frmMain
         Static nWidth As Integer
         If Not nWidth = Me.Width Or Not nHeight = Me.Height Then
             clsControl.Resize()
+            nWidth = Me.Width
+            nHeight = Me.Height
         End If
     End Sub
 
@@ -630,7 +632,7 @@ Public Class frmMain
             Dim lngFontSize As Single = CSng(cmbFontSize.Text)
             ' clsPref is updated only after the Font is built, so a failing name or size leaves
             ' the saved values untouched.
-            ffFont = New Font(strFontName, lngFontSize, bFontBold)
+            ffFont = New Font(strFontName, lngFontSize, CType(bFontBold, FontStyle))
             tbSrc.Font = ffFont
             tbDest.Font = ffFont
             clsPref.FontName = strFontName
@@ -1029,6 +1031,31 @@ Public Class frmMain
 #End Region
 
 #Region " 툴바 및 팝업 "
+
+    ''' <summary>
+    ''' Translates the selection, or the whole source text when nothing is selected, with the
+    ''' engine and languages of the translation bar. The request runs on a worker thread and the
+    ''' result is written into tbDest.
+    ''' </summary>
+    Private Sub mnuTranslate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTranslate.Click
+        Dim sText As String = tbSrc.SelectedText
+        If sText = "" Then sText = tbSrc.Text
+        If sText.Length > clsPref.TransLimit Then
+            MsgBox("한번에 " & clsPref.TransLimit & " 문자까지 번역할 수 있습니다. 앞의 " & clsPref.TransLimit & " 문자만 번역합니다.")
+            sText = sText.Substring(0, clsPref.TransLimit)
+        End If
+        ' The result pane is shown so the translation can be seen.
+        If Not pnlDest.Enabled Then mnuToolDest_Click(Me, New System.EventArgs)
+
+        clsTrans.textboxTarget = tbDest
+        clsTrans.sSrcText = sText
+        clsTrans.sSrcEngine = cmbEngine.Text
+        clsTrans.sSrcLanguage = cmbSrc.Text
+        clsTrans.sDestLanguage = cmbDest.Text
+        Dim thTrans As New System.Threading.Thread(AddressOf clsTrans.WebTransThread)
+        thTrans.IsBackground = True
+        thTrans.Start()
+    End Sub
 
     Public Sub UpdateTextMethod(ByVal strMessage As String)
         ' Each message becomes a new line in the result box, prefixed with the short time and a

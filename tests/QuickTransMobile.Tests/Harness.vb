@@ -1,0 +1,91 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Microsoft.Win32
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program as its users start it, mainModule.Main on its own UI thread, and lets a test
+''' act on its forms there and answer its dialogs.
+''' </summary>
+Friend Module Harness
+    Private thApp As Thread
+    Public Main As frmMain
+
+    ''' <summary>Starts with the settings of a fresh install.</summary>
+    Public Function Start(ParamArray args() As String) As frmMain
+        Registry.CurrentUser.DeleteSubKeyTree("Software\QuickTransMobile", False)
+        Return Restart(args)
+    End Function
+
+    ''' <summary>Starts again with the settings that the last run left.</summary>
+    Public Function Restart(ParamArray args() As String) As frmMain
+        Quit()
+        mainModule.sArg = ""
+        thApp = New Thread(Sub() mainModule.Main(args))
+        thApp.SetApartmentState(ApartmentState.STA)
+        thApp.Start()
+        Main = CType(WaitForForm(GetType(frmMain)), frmMain)
+        ' Form1_Load has run once the first document is there.
+        Until(Function() UI(Function() Main.clsData.Count > 0))
+        Return Main
+    End Function
+
+    Public Sub Quit()
+        If thApp Is Nothing Then Return
+        Post(Sub() Application.ExitThread())
+        thApp.Join(10000)
+        thApp = Nothing
+    End Sub
+
+    Public Sub UI(ByVal act As Action)
+        Main.Invoke(act)
+    End Sub
+
+    Public Function UI(Of T)(ByVal fn As Func(Of T)) As T
+        Return CType(Main.Invoke(fn), T)
+    End Function
+
+    ''' <summary>Runs act on the UI thread without waiting, for a command that opens a dialog.</summary>
+    Public Sub Post(ByVal act As Action)
+        Main.BeginInvoke(act)
+    End Sub
+
+    Public Sub Until(ByVal fnDone As Func(Of Boolean))
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        While Not fnDone()
+            If Now > dtEnd Then Throw New TimeoutException("condition not met")
+            Thread.Sleep(50)
+        End While
+    End Sub
+
+    Public Function WaitForForm(ByVal typForm As Type) As Form
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        While Now < dtEnd
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+                If typForm.IsInstanceOfType(frm) AndAlso frm.IsHandleCreated AndAlso frm.Visible Then Return frm
+            Next
+            Thread.Sleep(50)
+        End While
+        Throw New TimeoutException(typForm.Name & " did not open")
+    End Function
+
+    ''' <summary>Waits for a message box, answers it and returns its text.</summary>
+    Public Function Answer(ByVal result As DialogResult) As String
+        Dim frm As Form = WaitForForm(GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic))
+        Dim sText As String = CStr(frm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
+        frm.Invoke(Sub() frm.DialogResult = result)
+        Return sText
+    End Function
+
+    ''' <summary>Raises a control's event the way a click or key does.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal sMethod As String, ByVal e As EventArgs)
+        target.GetType.GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e})
+    End Sub
+
+    Public Function TempDir() As String
+        Dim sDir As String = Path.Combine(Path.GetTempPath, "qtm-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(sDir)
+        Return sDir
+    End Function
+End Module
