@@ -81,8 +81,8 @@ Public Class clsFormControl
     ''' </summary>
     Public Sub DynamicResize(ByVal nY As Int32)
         If (panelDest.Enabled) Then
-            panelSrc.Height = (nY - 2)      ' estimated tool height.
-            panelDest.Height = frmBase.Height - panelSrc.Height - getToolHeight() - 1
+            panelSrc.Height = (nY - panelSrc.Top - 2)      ' estimated tool height.
+            panelDest.Height = getFormHeight() - panelSrc.Height - getToolHeight() - 1
             Resize()
         End If
     End Sub
@@ -91,12 +91,12 @@ Public Class clsFormControl
     Public Sub ResizeSrc()
         ' Example: form 300, destination 105, tools 44, margin 5 gives 146. The source never goes
         ' below 20.
-        Dim nHeight As Int32 = frmBase.Height - getDestHeight() - getToolHeight() - getMargin()
+        Dim nHeight As Int32 = getFormHeight() - getDestHeight() - getToolHeight() - getMargin()
 
         With panelSrc
-            .Top = 0
+            .Top = frmBase.ClientSize.Height - getFormHeight()
             .Left = 0
-            .Width = frmBase.Width
+            .Width = frmBase.ClientSize.Width
             If (nHeight < 20) Then
                 .Height = 20
             Else
@@ -127,6 +127,18 @@ Public Class clsFormControl
         Next
         Return nHeight
     End Function
+    ''' <summary>
+    ''' The height the panels share. On the device the menu and the toolbar sit in the menu bar, so
+    ''' that is the form's height; here the menu is outside the client area and the toolbar docks at
+    ''' its top.
+    ''' </summary>
+    Private Function getFormHeight() As Int32
+        Dim nHeight As Int32 = frmBase.ClientSize.Height
+        For Each ctrl As Control In frmBase.Controls
+            If ctrl.Dock = DockStyle.Top And ctrl.Visible Then nHeight -= ctrl.Height
+        Next
+        Return nHeight
+    End Function
     Private Function getDestHeight() As Int32
         If (panelDest.Enabled) Then Return panelDest.Height
         Return 0
@@ -149,7 +161,7 @@ Public Class clsFormControl
     ''' </summary>
     Public Sub ResizeDest()
         With panelDest
-            .Height = frmBase.Height - panelSrc.Height - getToolHeight() - getMargin()
+            .Height = getFormHeight() - panelSrc.Height - getToolHeight() - getMargin()
         End With
 
         With panelDest.Controls(0)

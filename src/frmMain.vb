@@ -256,8 +256,8 @@ Public Class frmMain
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Debug.WriteLine("Y:" & e.Y & " | Dest.Top:" & pnlDest.Top & " | Src.H:" & pnlSrc.Height & " | Sum:" & pnlSrc.Top + pnlSrc.Height)
         ' Only Y positions more than 20 pixels inside the source and destination area are passed
-        ' on.
-        If e.Y > pnlSrc.Top + 20 And e.Y < pnlSrc.Height + pnlDest.Height - 20 Then
+        ' on, and only while the button is down: the device's stylus moves only when it touches.
+        If e.Button = MouseButtons.Left And e.Y > pnlSrc.Top + 20 And e.Y < pnlSrc.Height + pnlDest.Height - 20 Then
             clsControl.DynamicResize(e.Y)
         End If
     End Sub
