@@ -272,9 +272,10 @@ Public Class Files
         End If
 
         If bIsNoname Or Not Path = sTempPath Then
-            ' Renames the selected document's menu item, so the document being saved must be the
-            ' selected one.
+            ' Renames the selected document's menu item and the caption, so the document being
+            ' saved must be the selected one.
             frmMain.mnuView.MenuItems(frmMain.clsData.SelectedIndex + 8).Text = Name
+            frmMain.Text = Name
         End If
         sData = sNewData
 
@@ -283,20 +284,20 @@ Public Class Files
         Dim bytTemp As Byte()
         Dim sEncodeName As String
 
-        sEncodeName = objEncode.ToString
+        sEncodeName = objEncode.WebName
 
-        ' Encodings are matched by their ToString text. Only UTF-16 LE, UTF-16 BE and UTF-8 get a
-        ' byte-order mark. A one-element array means none.
+        ' Encodings are matched by their web names, as UTF-16 LE and BE share one type name. Only
+        ' UTF-16 LE, UTF-16 BE and UTF-8 get a byte-order mark. A one-element array means none.
         Select Case sEncodeName
-            Case Text.Encoding.Unicode.ToString
+            Case Text.Encoding.Unicode.WebName
                 ReDim bytPreamble(1)
                 bytPreamble(0) = &HFF
                 bytPreamble(1) = &HFE
-            Case Text.Encoding.BigEndianUnicode.ToString
+            Case Text.Encoding.BigEndianUnicode.WebName
                 ReDim bytPreamble(1)
                 bytPreamble(0) = &HFE
                 bytPreamble(1) = &HFF
-            Case Text.Encoding.UTF8.ToString
+            Case Text.Encoding.UTF8.WebName
                 ReDim bytPreamble(2)
                 bytPreamble(0) = &HEF
                 bytPreamble(1) = &HBB
@@ -336,7 +337,9 @@ Public Class Files
 
         objNewStream.Close()
 
-        ' A successful save leaves the document unchanged and no longer untitled.
+        ' A successful save leaves the document unchanged, no longer untitled, and in the encoding
+        ' it was written in.
+        objEncoding = objEncode
         Changed = False
         IsNoname = False
     End Sub

@@ -223,10 +223,9 @@ Public Class frmOpen
         End Try
     End Sub
     Private Function fnGetName(ByVal sInput As String) As String
-        ' InStrRev gives the 1-based position of the last backslash, which is also the 0-based
-        ' start of the name after it. For "\Windows\a.txt", position 9 gives "a.txt". With no
-        ' backslash, 0 returns the whole string.
-        Return sInput.Substring(InStrRev(sInput, "\"))
+        ' The listing gives paths with the system's own separator, so the system cuts off the name.
+        ' For "\Windows\a.txt" on the device and "/tmp/a.txt" here, that is "a.txt".
+        Return System.IO.Path.GetFileName(sInput)
     End Function
     Private Sub fnAddList(ByRef objList As ListView, ByVal sInput As String, ByVal nImgIndex As Integer)
         Try

@@ -11,6 +11,7 @@ Imports Microsoft.Win32
 Friend Module Harness
     Private thApp As Thread
     Public Main As frmMain
+    Private arPosted As IAsyncResult
 
     ''' <summary>Starts with the settings of a fresh install.</summary>
     Public Function Start(ParamArray args() As String) As frmMain
@@ -33,7 +34,7 @@ Friend Module Harness
 
     Public Sub Quit()
         If thApp Is Nothing Then Return
-        Post(Sub() Application.ExitThread())
+        If thApp.IsAlive Then Main.BeginInvoke(New Action(Sub() Application.ExitThread()))
         thApp.Join(10000)
         thApp = Nothing
     End Sub
@@ -48,7 +49,13 @@ Friend Module Harness
 
     ''' <summary>Runs act on the UI thread without waiting, for a command that opens a dialog.</summary>
     Public Sub Post(ByVal act As Action)
-        Main.BeginInvoke(act)
+        arPosted = Main.BeginInvoke(act)
+    End Sub
+
+    ''' <summary>Waits until the command last posted has run to its end.</summary>
+    Public Sub Done()
+        If Not arPosted.AsyncWaitHandle.WaitOne(20000) Then Throw New TimeoutException("the command did not end")
+        Main.EndInvoke(arPosted)
     End Sub
 
     Public Sub Until(ByVal fnDone As Func(Of Boolean))
@@ -67,7 +74,7 @@ Friend Module Harness
             Next
             Thread.Sleep(50)
         End While
-        Throw New TimeoutException(typForm.Name & " did not open")
+        Throw New TimeoutException(typForm.Name & " did not open; open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & "/" & f.Text & "/" & CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))))
     End Function
 
     ''' <summary>Waits for a message box, answers it and returns its text.</summary>
@@ -78,9 +85,43 @@ Friend Module Harness
         Return sText
     End Function
 
-    ''' <summary>Raises a control's event the way a click or key does.</summary>
+    ''' <summary>Raises a control's event on the UI thread, the way a click or key does.</summary>
     Public Sub Raise(ByVal target As Object, ByVal sMethod As String, ByVal e As EventArgs)
-        target.GetType.GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e})
+        UI(Sub() target.GetType.GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e}))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the file dialog that mnu opens: walks from the root folder to the folder of sPath
+    ''' through the list, picks the encoding at nEncoding and chooses the file's name.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal mnu As MenuItem, ByVal sPath As String, ByVal nEncoding As Integer)
+        Post(Sub() mnu.PerformClick())
+        Dim dlg As frmOpen = WaitForDialog()
+        dlg.Invoke(
+            Sub()
+                For Each sFolder As String In Path.GetDirectoryName(sPath).Split(New Char() {"/"c}, StringSplitOptions.RemoveEmptyEntries)
+                    OpenItem(dlg, sFolder)
+                Next
+                dlg.cmbEncoding.SelectedIndex = nEncoding
+                dlg.tbFileName.Text = Path.GetFileName(sPath)
+                dlg.btnOK.PerformClick()
+            End Sub)
+        Done()
+    End Sub
+
+    ''' <summary>Waits until the file dialog is open and has listed its folder.</summary>
+    Public Function WaitForDialog() As frmOpen
+        Dim dlg As frmOpen = CType(WaitForForm(GetType(frmOpen)), frmOpen)
+        Until(Function() CBool(dlg.Invoke(Function() dlg.ListView1.Items.Count > 0)))
+        Return dlg
+    End Function
+
+    ''' <summary>Opens a folder or file of the dialog's list, as its popup's 열기 does.</summary>
+    Public Sub OpenItem(ByVal dlg As frmOpen, ByVal sName As String)
+        Dim item As ListViewItem = dlg.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = sName)
+        item.Focused = True
+        item.Selected = True
+        dlg.mnuPopupOpen.PerformClick()
     End Sub
 
     Public Function TempDir() As String
