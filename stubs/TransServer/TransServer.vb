@@ -100,7 +100,7 @@ Public Module TransServer
             Case "cgi01.ocn.ne.jp"
                 Dim sPair As String = dicParams("langpair")
                 Dim sText As String = Translate(dicParams("sourceText"), sPair.Substring(0, 2), sPair.Substring(2))
-                Return "<html><body><TEXTAREA NAME=""responseText"" ROWS=""10"" COLS=""40"">" & sText & "</TEXTAREA></body></html>"
+                Return "<html><body><TEXTAREA NAME=""responseText"" ROWS=""10"" COLS=""40"">" & sText.Replace(vbLf, vbCrLf) & "</TEXTAREA></body></html>"
             Case "j2k.naver.com"
                 Dim sMode() As String = dicParams("mode").Split("2"c)
                 Dim sText As String = Translate(dicParams("body"), NaverCode(sMode(0)), NaverCode(sMode(1)))
