@@ -970,7 +970,7 @@ Public Class frmMain
 
         Do While nPos <= nEndpos AndAlso nFindPos > -1
             nLength = nEndpos - nPos
-            nFindPos = sSource.IndexOf(sText, nPos, nLength)
+            nFindPos = sSource.IndexOf(sText, nPos, nLength, objCompare)
             If nFindPos = -1 Then   ' 찾기 실패
                 Return -1
             End If
@@ -1005,7 +1005,7 @@ Public Class frmMain
         While nPos > -1 And nFindPos > -1
             ' Covers index 0 through nPos.
             nLength = nPos - nEndpos + 1
-            nFindPos = sSource.LastIndexOf(sText, nPos, nLength)
+            nFindPos = sSource.LastIndexOf(sText, nPos, nLength, objCompare)
             If nFindPos = -1 Then   ' 찾기 실패
                 Return -1
             End If
@@ -1026,6 +1026,8 @@ Public Class frmMain
             End If
             nPos = nFindPos - 1
         End While
+        ' A match at the start that is no whole word leaves the loop with nothing found.
+        Return -1
     End Function
 
 #End Region
