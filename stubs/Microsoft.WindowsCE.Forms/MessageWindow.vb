@@ -3,7 +3,7 @@
 ' a window by its caption and sends it a message, which ends in the window's WndProc on the
 ' thread that made the window, as the device's SendMessage does.
 Imports System.Collections.Generic
-Imports System.Threading
+Imports System.Windows.Forms
 
 Public Structure Message
     Public HWnd As IntPtr
@@ -24,13 +24,14 @@ End Structure
 Public Class MessageWindow
     Implements IDisposable
 
-    Private ReadOnly objContext As SynchronizationContext = SynchronizationContext.Current
-    Private ReadOnly nThreadId As Integer = Thread.CurrentThread.ManagedThreadId
+    ' A hidden control made on the window's thread, so a message sent from another thread runs there.
+    Private ReadOnly ctlThread As New Control
     Private ReadOnly hWindow As IntPtr
 
     Public Property Text() As String = ""
 
     Public Sub New()
+        ctlThread.CreateControl()
         hWindow = CoreDll.Register(Me)
     End Sub
 
@@ -44,15 +45,16 @@ Public Class MessageWindow
     End Sub
 
     Friend Sub Deliver(ByVal msg As Message)
-        If objContext Is Nothing OrElse Thread.CurrentThread.ManagedThreadId = nThreadId Then
-            WndProc(msg)
+        If ctlThread.InvokeRequired Then
+            ctlThread.Invoke(New Action(Sub() WndProc(msg)))
         Else
-            objContext.Send(Sub() WndProc(msg), Nothing)
+            WndProc(msg)
         End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CoreDll.Unregister(hWindow)
+        ctlThread.Dispose()
     End Sub
 End Class
 

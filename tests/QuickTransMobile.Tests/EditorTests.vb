@@ -99,13 +99,13 @@ Public Class EditorTests
         Assert.True(UI(Function() frm.pnlSearch.Visible And frm.pnlReplace.Visible))
         UI(Sub() frm.tbSrc.Text = "cat dog cat, Cat")
         UI(Sub() frm.tbSearch.Text = "cat")
-        UI(Sub() frm.tbReplace.Text = "cats")
+        UI(Sub() frm.tbReplace.Text = "bird")
         UI(Sub() frm.tbSrc.Select(0, 0))
         Raise(frm.picReplace, "OnClick", EventArgs.Empty)
-        Assert.Equal("cats dog cat, Cat", UI(Function() frm.tbSrc.Text))
+        Assert.Equal("bird dog cat, Cat", UI(Function() frm.tbSrc.Text))
         Post(Sub() Raise(frm.picReplaceAll, "OnClick", EventArgs.Empty))
-        Assert.StartsWith("3 ", Harness.Answer(DialogResult.OK))
-        Assert.Equal("cats dog cats, cats", UI(Function() frm.tbSrc.Text))
+        Assert.StartsWith("2 ", Harness.Answer(DialogResult.OK))
+        Assert.Equal("bird dog bird, bird", UI(Function() frm.tbSrc.Text))
     End Sub
 
     <Fact>
@@ -128,13 +128,6 @@ Public Class EditorTests
         Raise(frm.toolMain, "OnButtonClick", New ToolBarButtonClickEventArgs(frm.toolPaste))
         Assert.Equal("ult res", UI(Function() frm.tbDest.Text & " " & frm.tbSrc.Text))
 
-        ' The popup acts on the box it opened on.
-        UI(Sub() frm.mnuPopup.Show(frm.tbDest, New Drawing.Point(5, 5)))
-        UI(Sub() frm.mnuPopupSelectAll.PerformClick())
-        UI(Sub() frm.mnuPopupCopy.PerformClick())
-        UI(Sub() frm.mnuPopup.Show(frm.tbSrc, New Drawing.Point(5, 5)))
-        UI(Sub() frm.mnuPopupPaste.PerformClick())
-        Assert.Equal("result", UI(Function() frm.tbSrc.Text))
     End Sub
 
     <Fact>

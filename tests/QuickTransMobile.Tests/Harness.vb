@@ -9,12 +9,17 @@ Imports Microsoft.Win32
 ''' act on its forms there and answer its dialogs.
 ''' </summary>
 Friend Module Harness
+    ' Every run of the program uses one UI thread, as Mono's forms expect.
+    Private ReadOnly queStarts As New Concurrent.BlockingCollection(Of String())
+    Private ReadOnly evEnded As New AutoResetEvent(False)
     Private thApp As Thread
+    Private bRunning As Boolean
     Public Main As frmMain
     Private arPosted As IAsyncResult
 
     ''' <summary>Starts with the settings of a fresh install.</summary>
     Public Function Start(ParamArray args() As String) As frmMain
+        Quit()
         Registry.CurrentUser.DeleteSubKeyTree("Software\QuickTransMobile", False)
         Return Restart(args)
     End Function
@@ -23,9 +28,22 @@ Friend Module Harness
     Public Function Restart(ParamArray args() As String) As frmMain
         Quit()
         mainModule.sArg = ""
-        thApp = New Thread(Sub() mainModule.Main(args))
-        thApp.SetApartmentState(ApartmentState.STA)
-        thApp.Start()
+        If thApp Is Nothing Then
+            thApp = New Thread(
+                Sub()
+                    For Each sArgs() As String In queStarts.GetConsumingEnumerable()
+                        mainModule.Main(sArgs)
+                        evEnded.Set()
+                    Next
+                End Sub)
+            thApp.SetApartmentState(ApartmentState.STA)
+            thApp.IsBackground = True
+            thApp.Start()
+        End If
+        evEnded.Reset()
+        bRunning = True
+        queStarts.Add(args)
+        Main = Nothing
         Main = CType(WaitForForm(GetType(frmMain)), frmMain)
         ' Form1_Load has run once the first document is there.
         Until(Function() UI(Function() Main.clsData.Count > 0))
@@ -33,10 +51,18 @@ Friend Module Harness
     End Function
 
     Public Sub Quit()
-        If thApp Is Nothing Then Return
-        If thApp.IsAlive Then Main.BeginInvoke(New Action(Sub() Application.ExitThread()))
-        thApp.Join(10000)
-        thApp = Nothing
+        If Not bRunning Then Return
+        bRunning = False
+        ' The dialogs' default instances live on with the thread: each run gets new ones.
+        Dim quit As Action =
+            Sub()
+                QuickTransMobile.My.MyProject.Forms.frmOpen = Nothing
+                QuickTransMobile.My.MyProject.Forms.frmOptions = Nothing
+                QuickTransMobile.My.MyProject.Forms.frmAbout = Nothing
+                Application.ExitThread()
+            End Sub
+        If Not Main.IsDisposed Then Main.BeginInvoke(quit)
+        evEnded.WaitOne(10000)
     End Sub
 
     Public Sub UI(ByVal act As Action)
@@ -70,7 +96,7 @@ Friend Module Harness
         Dim dtEnd As Date = Now.AddSeconds(20)
         While Now < dtEnd
             For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray
-                If typForm.IsInstanceOfType(frm) AndAlso frm.IsHandleCreated AndAlso frm.Visible Then Return frm
+                If typForm.IsInstanceOfType(frm) AndAlso frm IsNot Main AndAlso frm.IsHandleCreated AndAlso frm.Visible Then Return frm
             Next
             Thread.Sleep(50)
         End While
