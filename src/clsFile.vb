@@ -41,7 +41,7 @@ Partial Public Class clsFile
                         sTitle = subFile.Name.Substring( _
                         Len(sNonameTitle), _
                         InStrRev(subFile.Name, ".") - Len(sNonameTitle) - 1)
-                        If IsNumeric(CInt(sTitle)) Then
+                        If IsNumeric(sTitle) Then
                             nTempCount = CInt(sTitle)
                         End If
                     End If

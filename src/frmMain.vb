@@ -178,7 +178,7 @@ Public Class frmMain
                 End If
             Next
 
-            If cmbFont.SelectedIndex = 0 Then
+            If cmbFont.SelectedIndex = -1 Then
                 cmbFont.Text = "Tahoma"
             Else
                 ' clsPref.FontBold holds a FontStyle value.
@@ -509,8 +509,7 @@ Public Class frmMain
                 TextSearch(tbSrc, tbSearch.Text, True, clsPref.CaseSensetive, clsPref.MatchWord)
             Case picReplace.Name
                 If tbSearch.Text = "" Then Exit Sub
-                TextSearch(tbSrc, tbSearch.Text, True, clsPref.CaseSensetive, clsPref.MatchWord)
-                ' The replacement goes into whatever selection TextSearch leaves.
+                If Not TextSearch(tbSrc, tbSearch.Text, True, clsPref.CaseSensetive, clsPref.MatchWord) Then Exit Sub
                 tbSrc.SelectedText = tbReplace.Text
                 tbSrc.SelectionLength = tbReplace.Text.Length
                 tbSrc.ScrollToCaret()
@@ -906,7 +905,8 @@ Public Class frmMain
         End If
 
         ' When the selection already holds the term, the start skips past it going forward, or
-        ' steps back before it going backward, so repeated Next or Prev moves to another match.
+        ' steps back one character before it going backward, so repeated Next or Prev moves to
+        ' another match.
         ' This test ignores case even in case-sensitive mode.
         If bForward = True Then
             ' 다음
@@ -921,15 +921,15 @@ Public Class frmMain
         Else
             ' 이전
             If sText.ToLower = tbTarget.SelectedText.ToLower Then
-                nStartPos -= sText.Length
+                nStartPos -= 1
             End If
             If bMatchWord Then
                 nFoundPos = MatchWordBackwardSearch(strText, sText, nStartPos, sCompareMethod)
             Else
                 ' LastIndexOf from nStartPos only finds matches that end at or before nStartPos.
-                ' Example: in "ab ab" with the second "ab" (index 3) selected, nStartPos becomes 1
-                ' and the match at 0 is found.
-                nFoundPos = strText.LastIndexOf(sText, nStartPos, sCompareMethod)
+                ' Example: in "ab ab" with the second "ab" (index 3) selected, nStartPos becomes 2
+                ' and the match at 0 is found. Before the first character there is nothing to find.
+                nFoundPos = If(nStartPos < 0, -1, strText.LastIndexOf(sText, nStartPos, sCompareMethod))
             End If
         End If
 
@@ -1086,7 +1086,7 @@ Public Class frmMain
                 Clipboard.SetDataObject(tbLastFocused.SelectedText)
             Case 9
                 iResult = Clipboard.GetDataObject
-                If iResult.GetDataPresent(DataFormats.Text) Then
+                If iResult IsNot Nothing AndAlso iResult.GetDataPresent(DataFormats.Text) Then
                     tbLastFocused.SelectedText = iResult.GetData(DataFormats.Text)
                 End If
         End Select
@@ -1115,7 +1115,7 @@ Public Class frmMain
                 Clipboard.SetDataObject(tbTarget.SelectedText)
             Case mnuPopupPaste.Text
                 iResult = Clipboard.GetDataObject
-                If iResult.GetDataPresent(DataFormats.Text) Then
+                If iResult IsNot Nothing AndAlso iResult.GetDataPresent(DataFormats.Text) Then
                     tbTarget.SelectedText = iResult.GetData(DataFormats.Text)
                 End If
 

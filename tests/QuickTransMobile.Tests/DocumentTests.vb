@@ -34,6 +34,13 @@ Public Class DocumentTests
         Raise(frm.toolMain, "OnButtonClick", New ToolBarButtonClickEventArgs(frm.toolNew))
         Assert.Equal(New String() {"Untitled1.txt", "Untitled2.txt", "Untitled3.txt*"}, MenuTexts(frm))
         Assert.Equal("Untitled3.txt", UI(Function() frm.Text))
+        ' The empty Untitled3.txt gives its place to a file whose name holds "Untitled" and no number.
+        Dim sPath As String = Path.Combine(sDir, "Untitled.txt")
+        File.WriteAllText(sPath, "")
+        UI(Sub() frm.RespondToMessage(sPath.Replace("/", "\")))
+        Post(Sub() frm.mnuFileNew.PerformClick())
+        Harness.Done()
+        Assert.Equal(New String() {"Untitled1.txt", "Untitled2.txt", "Untitled.txt", "Untitled3.txt*"}, MenuTexts(frm))
     End Sub
 
     <Fact>

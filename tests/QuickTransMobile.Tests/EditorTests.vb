@@ -29,7 +29,7 @@ Public Class EditorTests
     Public Sub TheFontBarSetsBothBoxesAndIsKept()
         Dim frm As frmMain = Harness.Start()
         UI(Sub() frm.mnuToolFont.PerformClick())
-        Dim sFont As String = UI(Function() CStr(frm.cmbFont.Items(frm.cmbFont.Items.Count - 1)))
+        Dim sFont As String = UI(Function() CStr(frm.cmbFont.Items(0)))
         UI(Sub() frm.cmbFont.SelectedItem = sFont)
         UI(Sub() frm.cmbFontSize.Text = "18")
         Raise(frm.cmbFontSize, "OnKeyDown", New KeyEventArgs(Keys.Enter))
@@ -50,19 +50,19 @@ Public Class EditorTests
     Public Sub FindMovesToTheNextAndPreviousMatch()
         Dim frm As frmMain = Harness.Start()
         UI(Sub() frm.mnuToolSearch.PerformClick())
-        UI(Sub() frm.tbSrc.Text = "Cat scat, a cat.")
+        UI(Sub() frm.tbSrc.Text = "Cat cat scat, cat.")
         UI(Sub() frm.tbSearch.Text = "cat")
         UI(Sub() frm.tbSrc.Select(0, 0))
-        Assert.Equal(0, Find(frm, frm.picNext))
-        Assert.Equal(5, Find(frm, frm.picNext))
-        Assert.Equal(12, Find(frm, frm.picNext))
-        Assert.Equal(5, Find(frm, frm.picPrev))
+        Assert.Equal({0, 4, 9, 14}, {Find(frm, frm.picNext), Find(frm, frm.picNext), Find(frm, frm.picNext), Find(frm, frm.picNext)})
+        ' Going back reaches a match that ends less than a term's length before the selected one,
+        ' and stays on the first.
+        Assert.Equal({9, 4, 0, 0}, {Find(frm, frm.picPrev), Find(frm, frm.picPrev), Find(frm, frm.picPrev), Find(frm, frm.picPrev)})
 
-        ' Case-sensitive skips "Cat"; whole words skip "scat". Both are kept.
-        Raise(frm.picCase, "OnClick", EventArgs.Empty)
+        ' Whole words skip "scat", case-sensitive skips "Cat". Both are kept.
         Raise(frm.picWord, "OnClick", EventArgs.Empty)
-        UI(Sub() frm.tbSrc.Select(0, 0))
-        Assert.Equal(12, Find(frm, frm.picNext))
+        Assert.Equal({4, 0}, {Find(frm, frm.picNext), Find(frm, frm.picPrev)})
+        Raise(frm.picCase, "OnClick", EventArgs.Empty)
+        Assert.Equal({4, 14, 4, 4}, {Find(frm, frm.picNext), Find(frm, frm.picNext), Find(frm, frm.picPrev), Find(frm, frm.picPrev)})
         Assert.True(frm.clsPref.CaseSensetive And frm.clsPref.MatchWord)
     End Sub
 
@@ -106,6 +106,9 @@ Public Class EditorTests
         Post(Sub() Raise(frm.picReplaceAll, "OnClick", EventArgs.Empty))
         Assert.StartsWith("2 ", Harness.Answer(DialogResult.OK))
         Assert.Equal("bird dog bird, bird", UI(Function() frm.tbSrc.Text))
+        ' With no match left, 바꾸기 leaves the text as it is.
+        Raise(frm.picReplace, "OnClick", EventArgs.Empty)
+        Assert.Equal("bird dog bird, bird", UI(Function() frm.tbSrc.Text))
     End Sub
 
     <Fact>
@@ -120,6 +123,9 @@ Public Class EditorTests
     <Fact>
     Public Sub ClipboardCommandsActOnTheLastFocusedBox()
         Dim frm As frmMain = Harness.Start()
+        ' With nothing copied, paste does nothing.
+        UI(Sub() Clipboard.Clear())
+        Raise(frm.toolMain, "OnButtonClick", New ToolBarButtonClickEventArgs(frm.toolPaste))
         UI(Sub() frm.tbDest.Text = "result")
         UI(Sub() frm.tbDest.Select(0, 3))
         Raise(frm.tbDest, "OnGotFocus", EventArgs.Empty)
