@@ -211,14 +211,12 @@ Public Class frmMain
             tbSrc.WordWrap = mnuWordwarp.Checked
             tbDest.WordWrap = mnuWordwarp.Checked
 
-#If DEBUG Then
             ' Toggling twice leaves the saved setting unchanged but redraws picCase and picWord to
             ' match it.
             TogleCaseSensetive()
             TogleCaseSensetive()
             TogleMatchWord()
             TogleMatchWord()
-#End If
 
             ' Each panel's Enabled follows the saved preference, and its Visible and menu check
             ' mark follow Enabled.
@@ -511,6 +509,7 @@ Public Class frmMain
                 If tbSearch.Text = "" Then Exit Sub
                 If Not TextSearch(tbSrc, tbSearch.Text, True, clsPref.CaseSensetive, clsPref.MatchWord) Then Exit Sub
                 tbSrc.SelectedText = tbReplace.Text
+                tbSrc.SelectionStart -= tbReplace.Text.Length
                 tbSrc.SelectionLength = tbReplace.Text.Length
                 tbSrc.ScrollToCaret()
             Case picReplaceAll.Name
@@ -751,9 +750,9 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Returns False only when the user cancels the save prompt, and mnuQuit and mnuCloseAll stop
-    ''' their loops on False. Passing bCloseAll True skips adding a blank document when the last one
-    ''' closes, which is what lets their While Count &gt; 0 loops end.
+    ''' Returns False only when the user cancels the save prompt or its save, and mnuQuit and
+    ''' mnuCloseAll stop their loops on False. Passing bCloseAll True skips adding a blank document
+    ''' when the last one closes, which is what lets their While Count &gt; 0 loops end.
     ''' </summary>
     Private Function FileClose(Optional ByVal bCloseAll As Boolean = False) As Boolean
         Dim dbcMsg As Integer
@@ -771,11 +770,13 @@ Public Class frmMain
             dbcMsg = MsgBox("파일이 변경되었습니다. 저장하시겠습니까?", vbYesNoCancel, "저장 확인")
             If dbcMsg = vbYes Then
                 mnuFileSave_Click(Me, New System.EventArgs)
+                ' A Save As that was cancelled or failed leaves the document unsaved and open.
+                If clsData.SelectedItem.Changed Or Not tbSrc.Text = clsData.SelectedItem.Data Then Return False
             ElseIf dbcMsg = vbCancel Then
                 Return False
             End If
         End If
-        ' Reached for both Yes and No, so the document is removed either way.
+        ' Reached for a saved Yes and for No.
         clsData.Remove(clsData.SelectedIndex)
         If bCloseAll = False Then
             Select Case clsData.Count

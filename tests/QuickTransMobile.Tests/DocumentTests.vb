@@ -159,6 +159,15 @@ Public Class DocumentTests
         Assert.Equal("Untitled1.txt", UI(Function() frm.Text))
         Assert.Equal("changed", File.ReadAllText(sPath))
 
+        ' Yes for an untitled document whose Save As is cancelled keeps it open.
+        UI(Sub() frm.tbSrc.Text = "unsaved")
+        Post(Sub() frm.mnuClose.PerformClick())
+        Harness.Answer(DialogResult.Yes)
+        Dim dlg As frmOpen = Harness.WaitForDialog()
+        dlg.Invoke(Sub() dlg.btnCancel.PerformClick())
+        Harness.Done()
+        Assert.Equal("unsaved", UI(Function() frm.tbSrc.Text))
+
         ' No drops the edits; close all leaves one empty document.
         UI(Sub() frm.tbSrc.Text = "dropped")
         UI(Sub() frm.mnuFileNew.PerformClick())
