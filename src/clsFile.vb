@@ -83,8 +83,6 @@ Partial Public Class clsFile
         mnuFile.Text = subFile.Name
         AddHandler mnuFile.Click, AddressOf frmMain.mnuFileList_Click
         mnuList.MenuItems.Add(mnuFile)
-        ' The first document has no document before it whose edits must be kept.
-        If nIndex = -1 Then nIndex = Count - 1
         Return FileAcvivate(Count - 1)
     End Function
     Public Function Addnew() As Files
@@ -103,9 +101,9 @@ Partial Public Class clsFile
 
         subFile = InnerList.Item(nNewIndex)
         ' The editor text must be written back into the outgoing document before nIndex moves, or
-        ' its edits are lost. It is only written back and marked changed when the text differs and
-        ' a different document is chosen.
-        If Not frmMain.tbSrc.Text = CType(InnerList.Item(nIndex), Files).Data And Not nNewIndex = nIndex Then 'Data is changing
+        ' its edits are lost. It is only written back and marked changed when a document was
+        ' selected before, the text differs and a different document is chosen.
+        If nIndex > -1 AndAlso Not frmMain.tbSrc.Text = CType(InnerList.Item(nIndex), Files).Data And Not nNewIndex = nIndex Then 'Data is changing
             CType(InnerList.Item(nIndex), Files).Data = frmMain.tbSrc.Text
             CType(InnerList.Item(nIndex), Files).Changed = True
         End If
@@ -165,15 +163,21 @@ Partial Public Class clsFile
         Dim subFile As Files
 
         subFile = CType(InnerList.Item(Index), Files)
+        ' The editor holds the selected document's text, which closing another document keeps.
+        If Not Index = nIndex And Not frmMain.tbSrc.Text = SelectedItem.Data Then
+            SelectedItem.Data = frmMain.tbSrc.Text
+            SelectedItem.Changed = True
+        End If
 
         ' The menu item is removed before the list entry, so both use the same index + 8 offset.
         mnuList.MenuItems.RemoveAt(Index + 8)
 
         If InnerList.Count > 1 Then
-            ' The selection moves back by one unless it is already on the first document.
+            ' The selection moves back by one unless it is already on the first document or the
+            ' closed document comes after it.
             If nIndex = 0 Then
                 nIndex = 0
-            Else
+            ElseIf Index <= nIndex Then
                 nIndex -= 1
             End If
         Else
@@ -312,30 +316,33 @@ Public Class Files
         ' File.Create overwrites any existing file at the path.
         objNewStream = File.Create(sPath)
 
-        bytTemp = Text.Encoding.Convert(Text.Encoding.Unicode, objEncode, Text.Encoding.Unicode.GetBytes(sData))
-        If bytPreamble.Length = 1 Then
-            ' ReDim takes an upper bound, so the array is one byte longer than the data. Write
-            ' drops that byte by writing Length - 1. For example, a 3-byte mark plus 5 data bytes
-            ' gives 9 slots and 8 written.
-            ReDim bytNewData(bytTemp.Length)
-            Array.Copy(bytTemp, bytNewData, bytTemp.Length)
-        Else
-            ReDim bytNewData(bytPreamble.Length + bytTemp.Length)
-            For nPreamble = 0 To bytPreamble.Length + bytTemp.Length - 1
-                If nPreamble < bytPreamble.Length Then
-                    bytNewData(nPreamble) = bytPreamble(nPreamble)
-                Else
-                    bytNewData(nPreamble) = bytTemp(nPreamble - bytPreamble.Length)
-                End If
-            Next
-        End If
-        If objNewStream.CanWrite Then
-            objNewStream.Write(bytNewData, 0, bytNewData.Length - 1)
-        Else
-            MsgBox("파일에 데이터를 쓸 수 없습니다.")
-        End If
-
-        objNewStream.Close()
+        Try
+            bytTemp = Text.Encoding.Convert(Text.Encoding.Unicode, objEncode, Text.Encoding.Unicode.GetBytes(sData))
+            If bytPreamble.Length = 1 Then
+                ' ReDim takes an upper bound, so the array is one byte longer than the data. Write
+                ' drops that byte by writing Length - 1. For example, a 3-byte mark plus 5 data bytes
+                ' gives 9 slots and 8 written.
+                ReDim bytNewData(bytTemp.Length)
+                Array.Copy(bytTemp, bytNewData, bytTemp.Length)
+            Else
+                ReDim bytNewData(bytPreamble.Length + bytTemp.Length)
+                For nPreamble = 0 To bytPreamble.Length + bytTemp.Length - 1
+                    If nPreamble < bytPreamble.Length Then
+                        bytNewData(nPreamble) = bytPreamble(nPreamble)
+                    Else
+                        bytNewData(nPreamble) = bytTemp(nPreamble - bytPreamble.Length)
+                    End If
+                Next
+            End If
+            If objNewStream.CanWrite Then
+                objNewStream.Write(bytNewData, 0, bytNewData.Length - 1)
+            Else
+                MsgBox("파일에 데이터를 쓸 수 없습니다.")
+            End If
+        Finally
+            ' The file is closed even when the conversion or the write fails.
+            objNewStream.Close()
+        End Try
 
         ' A successful save leaves the document unchanged, no longer untitled, and in the encoding
         ' it was written in.
