@@ -119,7 +119,7 @@ Public Class clsWebTrans
     Public sSrcLanguage As String
     Public sDestLanguage As String
 
-    Public Delegate Sub ApplyTextDelegate(ByVal sText As String)
+    Public Delegate Sub ApplyTextDelegate(ByVal tbTarget As TextBox, ByVal sText As String)
 
 #End Region
 
@@ -276,14 +276,16 @@ Public Class clsWebTrans
             If Not objStream Is Nothing Then objStream.Close()
             If Not objResponse Is Nothing Then objResponse.Close()
             MsgBox("인터넷 연결을 확인해 주십시오." & vbCr & vbCr & ex.Message)
+            ' A page that could not be cut is not shown as the translation.
+            webContent = ""
         End Try
 
         ' A control may only be changed on the thread that created it, so the update is marshalled
         ' there when this runs on a worker thread.
         If tbTarget.InvokeRequired Then
-            tbTarget.Invoke(New ApplyTextDelegate(AddressOf ApplyText), webContent)
+            tbTarget.Invoke(New ApplyTextDelegate(AddressOf ApplyText), tbTarget, webContent)
         Else
-            ApplyText(webContent)
+            ApplyText(tbTarget, webContent)
         End If
     End Sub
 
@@ -305,8 +307,8 @@ Public Class clsWebTrans
         WebTrans(textboxTarget, sSrcText, sSrcEngine, sSrcLanguage, sDestLanguage)
     End Sub
 
-    Private Sub ApplyText(ByVal sText As String)
-        textboxTarget.Text = sText
+    Private Sub ApplyText(ByVal tbTarget As TextBox, ByVal sText As String)
+        tbTarget.Text = sText
     End Sub
 
     ''' <summary>
