@@ -83,20 +83,20 @@ Partial Public Class clsFile
         mnuFile.Text = subFile.Name
         AddHandler mnuFile.Click, AddressOf frmMain.mnuFileList_Click
         mnuList.MenuItems.Add(mnuFile)
-        Return FileAcvivate(Count - 1)
+        Return FileActivate(Count - 1)
     End Function
     Public Function Addnew() As Files
         Return Add("", frmMain.clsPref.EncodingValue)
     End Function
-    Public Function FileAcvivate(ByVal mnuValue As MenuItem) As Files
+    Public Function FileActivate(ByVal mnuValue As MenuItem) As Files
         Dim nNewValue As Integer
 
         ' Finds the document by menu text, so the first document with that name wins. A name with
         ' no match gives -1.
         nNewValue = GetIndex(mnuValue.Text)
-        Return FileAcvivate(nNewValue)
+        Return FileActivate(nNewValue)
     End Function
-    Public Function FileAcvivate(ByVal nNewIndex As Integer) As Files
+    Public Function FileActivate(ByVal nNewIndex As Integer) As Files
         Dim subFile As Files
 
         subFile = InnerList.Item(nNewIndex)
@@ -188,7 +188,7 @@ Partial Public Class clsFile
             InnerList.Remove(subFile)
         End If
         ' Activates the document whose menu item now sits at the adjusted selection.
-        If Count > 0 Then FileAcvivate(mnuList.MenuItems(nIndex + 8))
+        If Count > 0 Then FileActivate(mnuList.MenuItems(nIndex + 8))
     End Sub
 
     Public Function SelectedItem() As Files

@@ -16,10 +16,10 @@ Public Class MsgWindow
 
     Protected Overloads Overrides Sub WndProc(ByRef msg As Message)
         Select Case msg.Msg
-            ' Message 1024 is WM_USER. Its LParam goes to BS.c. Every message, this one included,
-            ' still reaches the base handler.
+            ' Message 1024 is WM_USER. Its LParam goes to BS.AddChar. Every message, this one
+            ' included, still reaches the base handler.
             Case 1024
-                BS.c(msg.LParam)
+                BS.AddChar(msg.LParam)
         End Select
         MyBase.WndProc(msg)
     End Sub
@@ -37,7 +37,7 @@ Public Class BuildString
     Public Event StringOK(ByVal Result As String)
     Private sbResult As New System.Text.StringBuilder
 
-    Public Sub c(ByVal nChar As IntPtr)
+    Public Sub AddChar(ByVal nChar As IntPtr)
         If nChar = IntPtr.Zero Then
             Dim sResult As String = sbResult.ToString
             sbResult.Length = 0

@@ -711,7 +711,7 @@ Public Class frmMain
 
     Public Sub mnuFileList_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mnuTarget As MenuItem = CType(sender, MenuItem)
-        clsData.FileAcvivate(mnuTarget)
+        clsData.FileActivate(mnuTarget)
     End Sub
 
     Private Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click
