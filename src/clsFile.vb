@@ -89,12 +89,9 @@ Partial Public Class clsFile
         Return Add("", frmMain.clsPref.EncodingValue)
     End Function
     Public Function FileActivate(ByVal mnuValue As MenuItem) As Files
-        Dim nNewValue As Integer
-
         ' Finds the document by menu text, so the first document with that name wins. A name with
         ' no match gives -1.
-        nNewValue = GetIndex(mnuValue.Text)
-        Return FileActivate(nNewValue)
+        Return FileActivate(GetIndex(mnuValue.Text))
     End Function
     Public Function FileActivate(ByVal nNewIndex As Integer) As Files
         Dim subFile As Files
@@ -244,11 +241,11 @@ Public Class Files
         End Set
     End Property
 
-    Public Property Changed() As String
+    Public Property Changed() As Boolean
         Get
             Return bChanged
         End Get
-        Set(ByVal Value As String)
+        Set(ByVal Value As Boolean)
             bChanged = Value
         End Set
     End Property

@@ -118,9 +118,7 @@ Public Class clsFormControl
     ''' </summary>
     Private Function getToolHeight() As Int32
         Dim nHeight As Int32 = 0
-        Dim shownPanel As Panel
-        For Each pnl As Object In listToolPanel
-            shownPanel = CType(pnl, Panel)
+        For Each shownPanel As Panel In listToolPanel
             If shownPanel.Enabled Then
                 nHeight += shownPanel.Height
             End If
@@ -211,8 +209,7 @@ Public Class clsFormControl
     ''' Unlike the font and translation toolbars, this state is not saved to preferences.
     ''' </summary>
     Public Function TogleEncoding() As Boolean
-        Dim bEnable As Boolean = TogleTool(panelEncoding)
-        Return bEnable
+        Return TogleTool(panelEncoding)
     End Function
     Public Function TogleFont() As Boolean
         Dim bEnable As Boolean = TogleTool(panelFontOption)

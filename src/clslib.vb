@@ -124,7 +124,7 @@ Public Class clsPreferences
         Get
             ' The size is read back as text through GetSingleValue and converted with CSng. The
             ' default is "12".
-            Return CSng(GetSingleValue(nameFontSize, CStr(12)))
+            Return CSng(GetSingleValue(nameFontSize, "12"))
         End Get
         Set(ByVal value As Single)
             WriteReg(nameFontSize, value)

@@ -20,7 +20,7 @@ Public Class frmMain
     Private clsControl As New clsFormControl
     Private clsTrans As New clsWebTrans
     Dim sArg As String = mainModule.sArg
-    Private bInited As String
+    Private bInited As Boolean
     Private tbLastFocused As TextBox
     Dim MsgWnd As MsgWindow
 
@@ -764,7 +764,7 @@ Public Class frmMain
         '----------------------------------------------------------------------
 
 
-        If isChanged Or Not sTxt.Trim(Chr(0)) = clsData.SelectedItem.Data.Trim(Chr(0)) Then
+        If isChanged Or Not sTxt.Trim(vbNullChar) = clsData.SelectedItem.Data.Trim(vbNullChar) Then
             ' Yes saves through mnuFileSave_Click, No closes without saving, and Cancel keeps the
             ' document open.
             dbcMsg = MsgBox("파일이 변경되었습니다. 저장하시겠습니까?", vbYesNoCancel, "저장 확인")
@@ -1063,7 +1063,7 @@ Public Class frmMain
     Public Sub UpdateTextMethod(ByVal strMessage As String)
         ' Each message becomes a new line in the result box, prefixed with the short time and a
         ' tab.
-        tbDest.Text &= vbNewLine & Now.ToShortTimeString & Chr(9) & strMessage
+        tbDest.Text &= vbNewLine & Now.ToShortTimeString & vbTab & strMessage
     End Sub
 
     Private Sub toolMain_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles toolMain.ButtonClick

@@ -308,8 +308,7 @@ Public Class frmOpen
         End Try
     End Sub
     Private Function fnGetAppPath() As String
-        Dim sPath As String = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase)
-        Return sPath
+        Return System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase)
     End Function
     Private Sub tbFileName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbFileName.TextChanged
         ' FileName follows the text box, so a typed name is used as well as a tapped one.
