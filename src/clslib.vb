@@ -60,7 +60,7 @@ Public Class clsPreferences
     Const nameFont As String = "FontName"
     Const nameFontSize As String = "FontSize"
     Const nameFontBold As String = "FontBold"
-    Const nameCaseCensetive As String = "CaseSensetive"
+    Const nameCaseSensetive As String = "CaseSensetive"
     Const nameMatchWord As String = "MatchWord"
     Const nameWordwarp As String = "Wordwarp"
     Const nameToolDest As String = "ToolDest"
@@ -140,10 +140,10 @@ Public Class clsPreferences
     End Property
     Public Property CaseSensetive() As Boolean
         Get
-            Return GetBooleanValue(nameCaseCensetive)
+            Return GetBooleanValue(nameCaseSensetive)
         End Get
         Set(ByVal value As Boolean)
-            WriteReg(nameCaseCensetive, value)
+            WriteReg(nameCaseSensetive, value)
         End Set
     End Property
     Public Property MatchWord() As Boolean

@@ -488,7 +488,7 @@ Public Class frmMain
         TogleCaseSensetive()
     End Sub
 
-    Private Sub Multi_PictureBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picWord.Click
+    Private Sub picWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picWord.Click
         TogleMatchWord()
     End Sub
 
